@@ -36,6 +36,10 @@ Public Class HMConsultantsTests
         Return DBFunctions.getdata(dsnCompType, dsnCompStr, "Select * From HMConsultants Order By consid").Rows
     End Function
 
+    Private Function StoredRow(ByVal mIndex As Integer) As String()
+        Return TableRows()(mIndex).ItemArray.Select(Function(v) CStr(v)).ToArray()
+    End Function
+
     Private Sub OpenScreen()
         mForm = New HMConsultants
         mForm.Show()
@@ -160,8 +164,7 @@ Public Class HMConsultantsTests
         Assert.False(Box("consname").ReadOnly)
         Box("consname").Text = "Carol O'Neil"
         Btn("cmdSav").PerformClick()
-        Dim mRow As DataRow = TableRows()(0)
-        Assert.Equal({"1", "Carol ONeil", "Carol ONeil", "1", "0"}, mRow.ItemArray.Select(Function(v) CStr(v)).ToArray())
+        Assert.Equal({"1", "Carol ONeil", "Carol ONeil", "1", "0"}, StoredRow(0))
         Assert.Equal("0", Box("consid").Text)
         Assert.Equal("", Box("consname").Text)
         Assert.False(Btn("cmdSav").Enabled)
@@ -171,8 +174,7 @@ Public Class HMConsultantsTests
         Btn("cmdNew").PerformClick()
         Box("consname").Text = "Eve Adams"
         Btn("cmdSav").PerformClick()
-        Assert.Equal("Eve Adams", TableRows()(2)("consname"))
-        Assert.Equal(18, TableRows()(2)("consid"))
+        Assert.Equal({"18", "Eve Adams", "Eve Adams", "18", "0"}, StoredRow(2))
         Assert.Equal("1 17 18", GridCodes())
     End Sub
 
@@ -185,7 +187,7 @@ Public Class HMConsultantsTests
         Box("consname").Text = "Robert Jones"
         Btn("cmdSav").PerformClick()
         Assert.Equal(1, TableRows().Count)
-        Assert.Equal({"5", "Robert Jones", "Robert Jones", "5", "0"}, TableRows()(0).ItemArray.Select(Function(v) CStr(v)).ToArray())
+        Assert.Equal({"5", "Robert Jones", "Robert Jones", "5", "0"}, StoredRow(0))
         Assert.Equal("Robert Jones", Grid().Rows(0).Cells(1).Value)
         Assert.False(Btn("cmdSav").Enabled)
     End Sub
@@ -225,10 +227,16 @@ Public Class HMConsultantsTests
         Seed("(2,'Bob Jones')")
         Btn("cmdRev").PerformClick()
         Assert.Equal(2, TableRows().Count)
+        AssertBrowsingReloaded()
+    End Sub
+
+    ''' <summary>The reset and reload that Cancel and Refresh share: seeded rows 1 and 2 listed, browse mode, no record.</summary>
+    Private Sub AssertBrowsingReloaded()
         Assert.Equal("1 2", GridCodes())
         Assert.Equal("", Box("consname").Text)
         Assert.True(Box("consname").ReadOnly)
         Assert.False(Btn("cmdSav").Enabled)
+        Assert.False(Btn("cmdEdt").Enabled)
     End Sub
 
     <Fact>
@@ -241,10 +249,7 @@ Public Class HMConsultantsTests
         Seed("(2,'Bob Jones')")
         Btn("btnRefresh").PerformClick()
         Assert.Equal("Alice Smith", TableRows()(0)("consname"))
-        Assert.Equal("1 2", GridCodes())
-        Assert.Equal("", Box("consname").Text)
-        Assert.False(Btn("cmdSav").Enabled)
-        Assert.False(Btn("cmdEdt").Enabled)
+        AssertBrowsingReloaded()
     End Sub
 
     <Fact>
@@ -304,8 +309,9 @@ Public Class HMConsultantsTests
         Dim mAll As DataTable = HMWebAPIs.hmconsultants_getdata(0, "")
         Assert.Equal({"consid", "consname"}, mAll.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName).ToArray())
         Assert.Equal(3, mAll.Rows.Count)
-        Assert.Equal("Bob Jones", HMWebAPIs.hmconsultants_getdata("2", "").Rows(0)("consname"))
-        Assert.Equal(1, HMWebAPIs.hmconsultants_getdata("2", "").Rows.Count)
+        Dim mCode2 As DataTable = HMWebAPIs.hmconsultants_getdata("2", "")
+        Assert.Equal(1, mCode2.Rows.Count)
+        Assert.Equal("Bob Jones", mCode2.Rows(0)("consname"))
         Assert.Equal(0, HMWebAPIs.hmconsultants_getdata("1", "Bob").Rows.Count)
     End Sub
 End Class
