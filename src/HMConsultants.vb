@@ -291,7 +291,7 @@ Public Class HMConsultants
         End If
 
         ' Opening a row sets browse mode, which abandons any add or edit in progress.
-        If Val(consid.Text) <> 0 Then
+        If (e.RowIndex >= 0) And (Val(consid.Text) <> 0) Then
             CurRec = vbNull
             AddMode = vbEmpty
             RefrForm()

@@ -154,6 +154,11 @@ Public Class HMConsultantsTests
         Assert.Equal("2", Box("consid").Text)
         Assert.Equal("Bob Jones", Box("consname").Text)
         Assert.True(Btn("cmdEdt").Enabled)
+        Btn("cmdEdt").PerformClick()
+        Box("consname").Text = "Robert Jones"
+        DoubleClickRow(-1)
+        Assert.Equal("Robert Jones", Box("consname").Text)
+        Assert.True(Btn("cmdSav").Enabled)
     End Sub
 
     <Fact>
