@@ -21,15 +21,15 @@ Public Class HMConsultants
         Dim keyCode As Keys = CType(msg.WParam.ToInt32(), Keys)
         Select Case keyCode
             Case Keys.Enter
-                Select Case ActiveControl.GetType().Name.Trim().ToString().ToUpper()
+                Select Case ActiveControl.GetType().Name.ToUpper()
                     Case "TextBox".ToUpper()
-                        SendKeys.[Send]("{tab}")
+                        SendKeys.Send("{tab}")
                         Return True
                     Case "ComboBox".ToUpper()
-                        SendKeys.[Send]("{tab}")
+                        SendKeys.Send("{tab}")
                         Return True
                     Case "DateTimePicker".ToUpper()
-                        SendKeys.[Send]("{tab}")
+                        SendKeys.Send("{tab}")
                         Return True
                     Case Else
                         Return MyBase.ProcessCmdKey(msg, keyData)
