@@ -145,12 +145,11 @@ Public Class HMConsultants
     Private Sub cmdsav_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSav.Click
         Dim mData As DataTable
         Dim okSaving As Boolean
-        Dim msgResult As VariantType
         Dim mMaxData As DataTable
         sIsErrors = 0
 
         If sIsErrors <= 0 And Len(Trim(consname.Text)) <= 0 Then
-            msgResult = MsgBox("Name not properly entered!", vbOKOnly, "WARNING")
+            MsgBox("Name not properly entered!", vbOKOnly, "WARNING")
             sIsErrors = sIsErrors + 1
         End If
         If sIsErrors > 0 Then
