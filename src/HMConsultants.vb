@@ -40,15 +40,15 @@ Public Class HMConsultants
     End Function
 
     Private Sub HMConsultants_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim mIzVersion As String = ""
+        Dim mDllVersion As String = ""
         Dim mDllName As String = Me.GetType.Assembly.GetName.Name & ".dll"
         ' If the assembly file is not found under sComponentPath, the title shows "Ver. " with no
         ' number.
         If File.Exists(sComponentPath & "\" & mDllName) Then
             Dim fvi = FileVersionInfo.GetVersionInfo(sComponentPath & "\" & mDllName)
-            mIzVersion = fvi.FileVersion.ToString
+            mDllVersion = fvi.FileVersion.ToString
         End If
-        Me.Text = sMenudesc & " @ " & sCompName & " (" & sUserId & ") " & "Ver. " & mIzVersion
+        Me.Text = sMenudesc & " @ " & sCompName & " (" & sUserId & ") " & "Ver. " & mDllVersion
         ' Each position of sAccess is one right, where "1" grants it. If sAccess is too short, Mid
         ' returns an empty string, so the right is denied.
         AlowAdd = Mid(sAccess, 1, 1) = "1"
